@@ -28,9 +28,9 @@ Public Class Browser
         PostBack("__EVENTTARGET", target, "__EVENTARGUMENT", argument)
     End Sub
 
-    ''' <summary>The inner HTML of the element with the given id and tag, such as a label's span.</summary>
-    Public Function Inner(ByVal id As String, Optional ByVal tag As String = "span") As String
-        Dim found As Match = Regex.Match(Html, "<" & tag & "[^>]* id=""" & Regex.Escape(id) & """[^>]*>(.*?)</" & tag & ">", RegexOptions.Singleline)
+    ''' <summary>The inner HTML of the span with the given id, such as a label's.</summary>
+    Public Function Inner(ByVal id As String) As String
+        Dim found As Match = Regex.Match(Html, "<span id=""" & Regex.Escape(id) & """[^>]*>(.*?)</span>", RegexOptions.Singleline)
         Assert.True(found.Success, "no element " & id)
         Return found.Groups(1).Value
     End Function
@@ -56,6 +56,7 @@ Public Class Browser
     Private Function Send(ByVal body As String) As String
         Dim request As HttpWebRequest = CType(WebRequest.Create(_url), HttpWebRequest)
         request.CookieContainer = _cookies
+        request.UserAgent = "Mozilla/5.0 (X11; Linux x86_64) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/120.0 Safari/537.36"
         If body IsNot Nothing Then
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"

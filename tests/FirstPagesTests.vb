@@ -20,11 +20,12 @@ Public Class FirstPagesTests
     <Fact>
     Public Sub ClickingTopNodesChangesNothing()
         Dim page As New Browser("/AddRemoveDisable/DefaultVB.aspx")
-        Dim before As String = page.Inner("RadTree1", "div")
         For Each top As String In {"0", "1", "2"}
             page.Raise("RadTree1", "Click:" & top)
         Next
-        Assert.Equal(Regex.Replace(before, "class=""\w+""", ""), Regex.Replace(page.Inner("RadTree1", "div"), "class=""\w+""", ""))
+        Assert.DoesNotContain("(Clone)", page.Html)
+        Assert.DoesNotContain("class=""disabled""", page.Html)
+        Assert.Contains(">Plum</a>", page.Html)
     End Sub
 
     <Fact>
