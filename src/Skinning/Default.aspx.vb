@@ -13,15 +13,14 @@ Namespace Skinning
                 Dim dirInfo As New System.IO.DirectoryInfo(strPath)
                 Dim skins As New ArrayList
                 ' A skin folder with subfolders yields one entry per subfolder as
-                ' "folder/subfolder"; a folder without subfolders yields one entry bound by its
-                ' string form.
+                ' "folder/subfolder"; a folder without subfolders yields one entry, its name.
                 For Each dirInfo2 As System.IO.DirectoryInfo In dirInfo.GetDirectories()
                     If dirInfo2.GetDirectories.Length > 0 Then
                         For Each dirInfo3 As System.IO.DirectoryInfo In dirInfo2.GetDirectories
-                            skins.Add(dirInfo2.ToString & "/" & dirInfo3.ToString)
+                            skins.Add(dirInfo2.Name & "/" & dirInfo3.Name)
                         Next
                     Else
-                        skins.Add(dirInfo2)
+                        skins.Add(dirInfo2.Name)
                     End If
                 Next
                 RadioButtonList1.DataSource = skins
