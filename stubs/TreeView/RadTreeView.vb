@@ -504,6 +504,7 @@ document.addEventListener('drop', function (e) {
                     writer.RenderBeginTag("a")
                     writer.Write("edit")
                     writer.RenderEndTag()
+                    writer.Write(" ")
                 End If
                 If Not String.IsNullOrEmpty(node.ContextMenuName) AndAlso _menus.ContainsKey(node.ContextMenuName) Then
                     For Each item As XmlElement In _menus(node.ContextMenuName).SelectNodes("Item")
@@ -523,6 +524,7 @@ document.addEventListener('drop', function (e) {
             writer.RenderBeginTag("a")
             writer.WriteEncodedText(If(text, ""))
             writer.RenderEndTag()
+            writer.Write(" ")
         End Sub
 
 #End Region
