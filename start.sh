@@ -8,6 +8,7 @@ FCGI_PORT=${FCGI_PORT:-$((PORT + 1000))}
 ROOT=$(pwd)/src
 dotnet build src/TelerikTreeViewExamplesVBNET.vbproj -nologo -v quiet
 TMP=$(mktemp -d)
+chmod 755 "$TMP"
 sed -e "s|@TMP@|$TMP|g" -e "s|@PORT@|$PORT|g" -e "s|@ROOT@|$ROOT|g" -e "s|@FCGI_PORT@|$FCGI_PORT|g" nginx.conf > "$TMP/nginx.conf"
 fastcgi-mono-server4 /applications=/:"$ROOT" /socket=tcp:127.0.0.1:$FCGI_PORT &
 MONO_PID=$!
