@@ -35,6 +35,13 @@ Public Class Browser
         Return found.Groups(1).Value
     End Function
 
+    ''' <summary>The index path of the first node shown with the given text, as its postbacks name it.</summary>
+    Public Function NodePath(ByVal text As String) As String
+        Dim found As Match = Regex.Match(Html, "Click:([\d_]+)&#39;\)"">" & Regex.Escape(text) & "</a>")
+        Assert.True(found.Success, text & " is not shown")
+        Return found.Groups(1).Value
+    End Function
+
     Private Function FormFields() As Dictionary(Of String, String)
         Dim fields As New Dictionary(Of String, String)
         For Each input As Match In Regex.Matches(Html, "<input\b([^>]*)>")

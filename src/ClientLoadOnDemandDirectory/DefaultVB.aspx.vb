@@ -44,9 +44,9 @@ Public Class DefaultVB
 
         Dim dir As String
         For Each dir In dirs
-            ' Only backslash is split on. The last segment is the display name; for example,
-            ' "C:\site\TreeView" gives "TreeView".
-            Dim name As String() = dir.Split(New [Char]() {"\"c})
+            ' Backslash and slash are split on. The last segment is the display name; for example,
+            ' "C:\site\TreeView" or "/site/TreeView" gives "TreeView".
+            Dim name As String() = dir.Split(New [Char]() {"\"c, "/"c})
             Dim directoryInfo As String = name(name.Length - 1)
             Dim nodeDir As RadTreeNode = New RadTreeNode(directoryInfo)
             nodeDir.ImageUrl = "Folder.gif"
@@ -65,7 +65,7 @@ Public Class DefaultVB
 
         Dim file As String
         For Each file In files
-            Dim name As String() = file.Split(New [Char]() {"\"c})
+            Dim name As String() = file.Split(New [Char]() {"\"c, "/"c})
             Dim fileName As String = name(name.Length - 1)
             Dim nodeFile As RadTreeNode = New RadTreeNode(fileName)
 
@@ -109,9 +109,9 @@ Public Class DefaultVB
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Not (Page.IsPostBack) Then
-            ' The root is two levels above the page. IsUnderRootDirectory maps the same relative
-            ' path, so the two must stay in step.
-            Dim rootDir As String = Server.MapPath("../../")
+            ' The root is the site's root. IsUnderRootDirectory maps the same path, so the two must
+            ' stay in step.
+            Dim rootDir As String = Server.MapPath("~/")
             ' The root has no Value and no callback mode. Its first level is bound here, and it
             ' starts expanded.
             Dim rootNode As RadTreeNode = New RadTreeNode(rootDir)
@@ -146,7 +146,7 @@ Public Class DefaultVB
             Return False
         End If
         Dim separator As String = System.IO.Path.DirectorySeparatorChar.ToString()
-        Dim rootFull As String = System.IO.Path.GetFullPath(Server.MapPath("../../"))
+        Dim rootFull As String = System.IO.Path.GetFullPath(Server.MapPath("~/"))
         ' A trailing separator on both paths makes the prefix test match whole folder names. With
         ' root "C:\a\", the path "C:\ab" becomes "C:\ab\" and fails, although "C:\ab" starts with
         ' "C:\a".
