@@ -12,8 +12,8 @@ chmod 755 "$TMP"
 sed -e "s|@TMP@|$TMP|g" -e "s|@PORT@|$PORT|g" -e "s|@ROOT@|$ROOT|g" -e "s|@FCGI_PORT@|$FCGI_PORT|g" nginx.conf > "$TMP/nginx.conf"
 fastcgi-mono-server4 /applications=/:"$ROOT" /socket=tcp:127.0.0.1:$FCGI_PORT &
 MONO_PID=$!
+trap 'kill $(cat "$TMP/nginx.pid" 2>/dev/null) $MONO_PID 2>/dev/null; rm -rf "$TMP"' EXIT
 nginx -c "$TMP/nginx.conf" -e "$TMP/error.log"
-trap 'kill $(cat "$TMP/nginx.pid") $MONO_PID 2>/dev/null; rm -rf "$TMP"' EXIT
 trap 'exit 0' INT TERM
 echo "Serving http://127.0.0.1:$PORT/"
 wait $MONO_PID
