@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Browser
     Private Shared ReadOnly Root As String = If(Environment.GetEnvironmentVariable("SITE_URL"), "http://127.0.0.1:8080")
-    Private ReadOnly _cookies As New CookieContainer()
+    Private _cookies As New CookieContainer()
     Private _url As String
 
     Public Property Html As String
@@ -26,6 +26,11 @@ Public Class Browser
     ''' <summary>Posts the form back as __doPostBack(target, argument) does.</summary>
     Public Sub Raise(ByVal target As String, ByVal argument As String)
         PostBack("__EVENTTARGET", target, "__EVENTARGUMENT", argument)
+    End Sub
+
+    ''' <summary>Drops the session cookie, as a session that has expired does.</summary>
+    Public Sub EndSession()
+        _cookies = New CookieContainer()
     End Sub
 
     ''' <summary>The inner HTML of the span with the given id, such as a label's.</summary>

@@ -68,4 +68,15 @@ Public Class LoadOnDemandTests
         Assert.Equal("1_1", page.NodePath("Training"))
     End Sub
 
+    <Fact>
+    Public Sub AnEndedSessionStillExpandsAndChangesTheMessage()
+        Dim page As New Browser(Database)
+        page.EndSession()
+        page.Raise("RadTree1", "Toggle:0")
+        Assert.Equal("0_0", page.NodePath("Hardware"))
+        page.PostBack("LoadingMessagePos", "Below", "__EVENTTARGET", "LoadingMessagePos$2")
+        Assert.Contains("LoadingMessagePosition=""Below""", page.Html)
+        Assert.Equal("0", page.NodePath("Products"))
+    End Sub
+
 End Class

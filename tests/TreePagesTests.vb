@@ -66,6 +66,9 @@ Public Class TreePagesTests
         page.Raise("RadTree1", "Edit:0_1:Archive")
         Assert.Contains(">Archive</a>", page.Html)
         Assert.DoesNotContain(">Sent</a>", page.Html)
+        page.Raise("RadTree1", "Edit:0_0:Notes")
+        Assert.Contains(">Notes</a>", page.Html)
+        Assert.Contains(">Archive</a>", page.Html)
     End Sub
 
     <Fact>

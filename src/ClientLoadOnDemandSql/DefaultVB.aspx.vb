@@ -116,6 +116,9 @@ Public Class DefaultVB
         Dim storedNode As RadTreeNode
         Dim storedTree As Telerik.WebControls.RadTreeView
         Dim treeViewState As String = CType(Session("treeViewState"), String)
+        ' A session that has ended holds no stored tree to update; the reply still carries the
+        ' children.
+        If treeViewState Is Nothing Then Return
         storedTree = New Telerik.WebControls.RadTreeView
         storedTree.LoadXmlString(treeViewState)
         storedNode = storedTree.FindNodeByValue(e.NodeClicked.Value)
@@ -131,9 +134,9 @@ Public Class DefaultVB
 
     Protected Sub LoadingMessagePositionChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim treeViewState As String = Session("treeViewState")
-        ' The tree is reloaded from the session copy before the message settings change, so the
-        ' postback renders the nodes loaded so far.
-        RadTree1.LoadXmlString(treeViewState)
+        ' The tree is reloaded from the session copy, where the session still holds one, before the
+        ' message settings change, so the postback renders the nodes loaded so far.
+        If Not treeViewState Is Nothing Then RadTree1.LoadXmlString(treeViewState)
         Select Case LoadingMessagePos.SelectedItem.Value
             Case "Before"
                 RadTree1.LoadingMessagePosition = Telerik.WebControls.LoadingMessagePosition.Before

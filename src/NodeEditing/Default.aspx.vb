@@ -13,7 +13,9 @@ Namespace NodeEditing
 
         Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
             'Put user code to initialize the page here
-            RadTree1.LoadContentFile("tree.xml")
+            If Not Page.IsPostBack Then
+                RadTree1.LoadContentFile("tree.xml")
+            End If
         End Sub
 
         Protected Overrides Sub OnInit(ByVal e As EventArgs)

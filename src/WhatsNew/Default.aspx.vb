@@ -121,6 +121,8 @@ Namespace WhatsNew
                 sourceNode.TreeView.ClearSelectedNodes()
             ElseIf e.HtmlElementID = "Grid" Then
                 'Drop on the grid control. Get the datatable from Session and bind again the datagrid, after adding the node(s)
+                'A session that has ended gets a new table with the filler rows first
+                If Session("DataTable") Is Nothing Then PopulateGrid()
                 Dim dt As DataTable = Session("DataTable")
                 If sourceNode.TreeView.SelectedNodes.Count <= 1 Then
                     AddRowToGrid(dt, sourceNode)
