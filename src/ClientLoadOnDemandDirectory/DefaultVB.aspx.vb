@@ -46,9 +46,9 @@ Public Class DefaultVB
         For Each dir In dirs
             ' Backslash and slash are split on. The last segment is the display name; for example,
             ' "C:\site\TreeView" or "/site/TreeView" gives "TreeView".
-            Dim name As String() = dir.Split(New [Char]() {"\"c, "/"c})
-            Dim directoryInfo As String = name(name.Length - 1)
-            Dim nodeDir As RadTreeNode = New RadTreeNode(directoryInfo)
+            Dim segments As String() = dir.Split(New [Char]() {"\"c, "/"c})
+            Dim dirName As String = segments(segments.Length - 1)
+            Dim nodeDir As RadTreeNode = New RadTreeNode(dirName)
             nodeDir.ImageUrl = "Folder.gif"
             ' Value holds the full path. NodeExpand reads it back and checks it against the root
             ' before listing.
@@ -65,8 +65,8 @@ Public Class DefaultVB
 
         Dim file As String
         For Each file In files
-            Dim name As String() = file.Split(New [Char]() {"\"c, "/"c})
-            Dim fileName As String = name(name.Length - 1)
+            Dim segments As String() = file.Split(New [Char]() {"\"c, "/"c})
+            Dim fileName As String = segments(segments.Length - 1)
             Dim nodeFile As RadTreeNode = New RadTreeNode(fileName)
 
             Dim fi As FileInfo = New FileInfo(file)

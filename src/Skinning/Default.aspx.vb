@@ -14,13 +14,13 @@ Namespace Skinning
                 Dim skins As New ArrayList
                 ' A skin folder with subfolders yields one entry per subfolder as
                 ' "folder/subfolder"; a folder without subfolders yields one entry, its name.
-                For Each dirInfo2 As System.IO.DirectoryInfo In dirInfo.GetDirectories()
-                    If dirInfo2.GetDirectories.Length > 0 Then
-                        For Each dirInfo3 As System.IO.DirectoryInfo In dirInfo2.GetDirectories
-                            skins.Add(dirInfo2.Name & "/" & dirInfo3.Name)
+                For Each skinDir As System.IO.DirectoryInfo In dirInfo.GetDirectories()
+                    If skinDir.GetDirectories.Length > 0 Then
+                        For Each subDir As System.IO.DirectoryInfo In skinDir.GetDirectories
+                            skins.Add(skinDir.Name & "/" & subDir.Name)
                         Next
                     Else
-                        skins.Add(dirInfo2.Name)
+                        skins.Add(skinDir.Name)
                     End If
                 Next
                 RadioButtonList1.DataSource = skins
