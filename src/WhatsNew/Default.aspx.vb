@@ -23,14 +23,14 @@ Namespace WhatsNew
         Private Sub PopulateGrid()
             ' The same three placeholder strings become each row's Text, Value and Category,
             ' giving three filler rows before anything is dropped.
-            Dim ph() As String = {"Drop", "A Tree Node", "Here"}
+            Dim placeholders() As String = {"Drop", "A Tree Node", "Here"}
             Dim dt As DataTable = New DataTable()
             dt.Columns.Add("Text")
             dt.Columns.Add("Value")
             dt.Columns.Add("Category")
-            dt.Rows.Add(ph)
-            dt.Rows.Add(ph)
-            dt.Rows.Add(ph)
+            dt.Rows.Add(placeholders)
+            dt.Rows.Add(placeholders)
+            dt.Rows.Add(placeholders)
             ' HandleDrop reads this table back from Session and appends to it, so rows dropped on
             ' the grid survive later postbacks.
             Session.Item("DataTable") = dt
@@ -39,15 +39,15 @@ Namespace WhatsNew
         End Sub
 
         Private Sub AddRowToGrid(ByVal dt As DataTable, ByVal node As RadTreeNode)
-            ' arr(2) holds three elements, 0 to 2, in the same order as the columns added in
+            ' row(2) holds three elements, 0 to 2, in the same order as the columns added in
             ' PopulateGrid.
-            Dim arr(2) As String
-            arr(0) = node.Text
-            arr(1) = node.Value
-            arr(2) = node.Category
-            dt.Rows.Add(arr)
+            Dim row(2) As String
+            row(0) = node.Text
+            row(1) = node.Value
+            row(2) = node.Category
+            dt.Rows.Add(row)
             DataGrid1.DataSource = dt
-            Datagrid1.DataBind()
+            DataGrid1.DataBind()
         End Sub
 
         Protected Sub InitCheckBoxes()

@@ -79,15 +79,15 @@ Namespace TreeView.Examples.Functionality.DragAndDropNodes
         End Sub
         Private Sub PopulateGrid()
 
-            Dim someStrings As String() = New String() {"One", "Two", "Three"}
+            Dim placeholders As String() = New String() {"One", "Two", "Three"}
 
             Dim dt As New DataTable()
             dt.Columns.Add("Text") ' <- grid columns
             dt.Columns.Add("Value")
             dt.Columns.Add("Category")
-            dt.Rows.Add(someStrings)
-            dt.Rows.Add(someStrings)
-            dt.Rows.Add(someStrings)
+            dt.Rows.Add(placeholders)
+            dt.Rows.Add(placeholders)
+            dt.Rows.Add(placeholders)
             'bind to grid
             Session("DataTable") = dt
             DataGrid1.DataSource = dt
@@ -96,11 +96,11 @@ Namespace TreeView.Examples.Functionality.DragAndDropNodes
         End Sub
         Private Sub AddRowToGrid(ByVal dt As DataTable, ByVal node As RadTreeNode)
 
-            Dim someStrings As String() = New String() {node.Text, node.Value, node.Category}
+            Dim row As String() = New String() {node.Text, node.Value, node.Category}
 
             ' We add actions in this sequence: first : add to the datatable,
             ' then :  bind the datatable to the DataGrid, at last rebind the datagrid
-            dt.Rows.Add(someStrings)
+            dt.Rows.Add(row)
             DataGrid1.DataSource = dt
             DataGrid1.DataBind()
 
