@@ -21,8 +21,7 @@ Namespace ContextMenu
         End Sub
         Protected Sub ContextClicked(ByVal sender As Object, ByVal e As RadTreeNodeEventArgs)
 
-            Dim msg As String = String.Format("You clicked the <b>'{0}'</b> context item for node <b>'{1}'</b>", e.ContextMenuItemText, e.NodeClicked.Text)
-            message.Text = msg
+            message.Text = String.Format("You clicked the <b>'{0}'</b> context item for node <b>'{1}'</b>", e.ContextMenuItemText, e.NodeClicked.Text)
 
         End Sub
         Protected Sub NodeClicked(ByVal sender As Object, ByVal e As RadTreeNodeEventArgs)

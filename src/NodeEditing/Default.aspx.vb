@@ -5,9 +5,7 @@ Namespace NodeEditing
 
         Protected RadTree1 As Telerik.WebControls.RadTreeView
         Protected Sub HandleNodeEdit(ByVal sender As Object, ByVal NodeEvents As Telerik.WebControls.RadTreeNodeEventArgs)
-            Dim newText As String
-            newText = NodeEvents.NewText
-            NodeEvents.NodeEdited.Text = newText
+            NodeEvents.NodeEdited.Text = NodeEvents.NewText
 
         End Sub
 

@@ -63,9 +63,7 @@ Namespace WhatsNew
         ''' unchanged text.
         ''' </summary>
         Protected Sub HandleNodeEdit(ByVal sender As Object, ByVal NodeEvents As RadTreeNodeEventArgs)
-            Dim newText As String
-            newText = NodeEvents.NewText
-            NodeEvents.NodeEdited.Text = newText
+            NodeEvents.NodeEdited.Text = NodeEvents.NewText
         End Sub
 
         ''' <summary>
@@ -73,10 +71,9 @@ Namespace WhatsNew
         ''' nothing.
         ''' </summary>
         Protected Sub HandleContextClick(ByVal sender As Object, ByVal NodeEvents As RadTreeNodeEventArgs)
-            Dim ctxtMenuItemText As String = NodeEvents.ContextMenuItemText
             Dim nClicked As RadTreeNode = NodeEvents.NodeClicked
 
-            Select Case ctxtMenuItemText
+            Select Case NodeEvents.ContextMenuItemText
                 Case "Delete node"
                     nClicked.Owner.Nodes.Remove(nClicked)
                 Case "Copy node (clone)"
