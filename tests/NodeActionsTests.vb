@@ -1,5 +1,5 @@
-''' <summary>The pages of the first issue: AddRemoveDisable, CheckBoxes and ModalDialog.</summary>
-Public Class FirstPagesTests
+''' <summary>Clicks and ticks acting on nodes (AddRemoveDisable, CheckBoxes), and a form posted back (ModalDialog).</summary>
+Public Class NodeActionsTests
 
     <Fact>
     Public Sub ClickingChildrenAddsRemovesAndDisablesForGood()
